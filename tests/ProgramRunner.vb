@@ -23,7 +23,7 @@ Public MustInherit Class ProgramRunner
         Dim endedInTime As Boolean = True
         Dim timer As New Timer With {.Interval = 250}
         AddHandler timer.Tick, Sub()
-                                   For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(o) Not o.IsDisposed).ToList()
                                        Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                                        onTick(f, If(text Is Nothing, Nothing, CStr(text.GetValue(f))))
                                    Next
