@@ -41,7 +41,7 @@ Public MustInherit Class ProgramRunner
         Return endedInTime
     End Function
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
         WriteConfiguration(m_sample)
     End Sub
 
