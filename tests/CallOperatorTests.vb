@@ -22,7 +22,7 @@ Public Class CallOperatorTests
 
     ''' <summary>
     ''' Double-clicks the operator at operatore (none when -1) with the line at linea selected in
-    ''' the started program, then returns what the viewer receives within 10 s, or Nothing.
+    ''' the started program, then returns what the viewer receives within 3 s, or Nothing.
     ''' </summary>
     Private Function DoubleClick(ByVal linea As Integer, ByVal operatore As Integer) As String
         Dim received As String = Nothing, shown As String = Nothing, clicked As Boolean
@@ -37,7 +37,7 @@ Public Class CallOperatorTests
                                            .lstOperatori.SelectedIndex = operatore
                                            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(.lstOperatori, {EventArgs.Empty})
                                            Dim accept = m_viewer.AcceptTcpClientAsync()
-                                           If accept.Wait(If(operatore < 0, 1000, 10000)) Then
+                                           If accept.Wait(3000) Then
                                                Using client = accept.Result, reader As New IO.StreamReader(client.GetStream())
                                                    received = reader.ReadLine()
                                                End Using
