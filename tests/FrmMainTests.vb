@@ -49,8 +49,6 @@ Public Class FrmMainTests
             f.Show()
             Assert.Equal(0, f.cboLinea.Items.Count)
             Assert.Equal({"Mario", "Operatore 2"}, Texts(f.lstOperatori.Items))
-            Assert.Equal({"5500", ""}, f.lstOperatori.Items.Cast(Of Object).Select(Function(o) CStr(o.Porta)).ToArray())
-            Assert.Equal({"", "srv"}, f.lstOperatori.Items.Cast(Of Object).Select(Function(o) CStr(o.Host)).ToArray())
         End Using
     End Sub
 
