@@ -32,21 +32,26 @@ Public Class CallOperatorTests
                                        f.Close()
                                    ElseIf TypeOf f Is frmMain AndAlso Not clicked Then
                                        clicked = True
-                                       With CType(f, frmMain)
-                                           .cboLinea.SelectedIndex = linea
-                                           .lstOperatori.SelectedIndex = operatore
-                                           GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(.lstOperatori, {EventArgs.Empty})
-                                           Dim accept = m_viewer.AcceptTcpClientAsync()
-                                           If accept.Wait(3000) Then
-                                               Using client = accept.Result, reader As New IO.StreamReader(client.GetStream())
-                                                   received = reader.ReadLine()
-                                               End Using
-                                           End If
-                                           .btnEsci.PerformClick()
-                                       End With
+                                       ' Posted, so that the ticks go on while a message box is open.
+                                       f.BeginInvoke(New MethodInvoker(Sub() received = CallFrom(CType(f, frmMain), linea, operatore)))
                                    End If
                                End Sub))
         Assert.Null(shown)
+        Return received
+    End Function
+
+    Private Function CallFrom(ByVal f As frmMain, ByVal linea As Integer, ByVal operatore As Integer) As String
+        Dim received As String = Nothing
+        f.cboLinea.SelectedIndex = linea
+        f.lstOperatori.SelectedIndex = operatore
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.lstOperatori, {EventArgs.Empty})
+        Dim accept = m_viewer.AcceptTcpClientAsync()
+        If accept.Wait(3000) Then
+            Using client = accept.Result, reader As New IO.StreamReader(client.GetStream())
+                received = reader.ReadLine()
+            End Using
+        End If
+        f.btnEsci.PerformClick()
         Return received
     End Function
 
@@ -59,7 +64,7 @@ Public Class CallOperatorTests
     <Fact>
     Public Sub NothingIsCalledWithoutOperatorOrServer()
         Assert.Null(DoubleClick(1, -1))
-        Dim server As String = IO.Path.GetDirectoryName(ConfigurationFile) & "\tvnserver.exe"
+        Dim server As String = ChiamaAssistenzaBrivalin.My.Application.Info.DirectoryPath & "\TightVNC\tvnserver.exe"
         IO.File.Move(server, server & ".tolto")
         Try
             Assert.Null(DoubleClick(1, 0))
