@@ -246,6 +246,7 @@ Public Class frmMain
         If operatore.Host > "" Then
             host = operatore.Host & IIf(operatore.Porta > "", ":" & operatore.Porta, "")
         Else
+            If linea Is Nothing Then Exit Sub
             host = linea.IpAddress & IIf(operatore.Porta > "", ":" & operatore.Porta, "")
         End If
 
