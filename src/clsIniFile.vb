@@ -49,13 +49,13 @@ Class clsIniFile
         mSezioni = New Collection
 
         ' Collection keys compare without case, so a section name repeated in the file, even in
-        ' another case, makes Add throw.
+        ' another case, is listed once.
         Do While fs.EndOfStream = False
             line = fs.ReadLine.Trim
             If line.StartsWith("[") AndAlso line.EndsWith("]") Then
                 ' "[Rete]" becomes "Rete".
                 line = line.Substring(1, line.Length - 2) 'elimino i caratteri [ e ]
-                collElencoSezioni.Add(line, line)  'aggiungo alla collection
+                If Not collElencoSezioni.Contains(line) Then collElencoSezioni.Add(line, line)  'aggiungo alla collection
             End If
         Loop
         fs.Close()
