@@ -161,17 +161,11 @@ Public Class frmMain
 
     Private Sub frmMain_Load(ByVal sender As Object, _
                              ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim success As Boolean = True
-
         ' AndAlso stops at the first step returning False, and the form then closes. A missing
         ' [ip] section counts as a failure, but an empty operator list does not.
         If Not (mf_LoadConfigurationIniFile() AndAlso _
                 mf_AddConnessioniInternet() AndAlso _
                 mf_AddOperatoriAssistenzaRemota()) Then
-            success = False
-        End If
-
-        If Not success Then
             Me.Close()
         End If
     End Sub
@@ -199,7 +193,7 @@ Public Class frmMain
                 Dim processes As Process() = Process.GetProcessesByName("tvnserver")
                 If processes.Length = 0 Then
                     psi.Arguments = " -run"
-                    Dim p As Process = Process.Start(psi)
+                    Process.Start(psi)
                     System.Threading.Thread.Sleep(2000)
                 Else
                     ' A tvnserver process already exists. The -controlservice form is used only if
