@@ -95,10 +95,9 @@ Class clsIniFile
 
     Public Function ReadIni(ByRef section As String, ByRef Key As String) As String
         Dim ret As New StringBuilder(4096)
-        Dim i As Integer
         ' A missing key yields the empty default; values over 4095 characters come back cut,
         ' because the buffer also holds the terminator.
-        i = GetPrivateProfileString(section, Key, "", ret, ret.Capacity, mNomeFile)
+        GetPrivateProfileString(section, Key, "", ret, ret.Capacity, mNomeFile)
         Return ret.ToString.Trim
     End Function
 
@@ -139,16 +138,14 @@ Class clsIniFile
     End Function
 
     Public Sub WriteIni(ByRef Section As String, ByRef Key As String, ByRef Value As String)
-        Dim i As Boolean
         'here the function WritePrivateProfileString inserts new Section/key or updates value in existing Section/key 
-        i = WritePrivateProfileString(Section, Key, Value, mNomeFile)
+        WritePrivateProfileString(Section, Key, Value, mNomeFile)
     End Sub
 
     Public Sub WriteIniSection(ByRef Section As String, ByRef Value As String)
-        Dim i As Boolean
         ' Value replaces every key of the section and must hold key=value entries separated by
         ' Chr(0).
-        i = WritePrivateProfileSection(Section, Value, mNomeFile)
+        WritePrivateProfileSection(Section, Value, mNomeFile)
     End Sub
 
 
